@@ -20,6 +20,8 @@ Public Class Setup
         KPPAT_Installation.Text = "&KPP Auswahltool Version 7.91"
         Willkommen.Text = "Willkommen bei der Installation des KPP Auswahltools Version 7.91 (Netzwerkinstallation Client)"
         Me.Text = "Setup KPP AT 7.91 (Netzwerkinstallation Client) - Setupversion 7.91 vom 12.12.2019"
+        ' The Native Client packages lie in the setup's own folder.
+        strSetupPfad = New System.IO.FileInfo(Application.ExecutablePath).DirectoryName & "\"
         ' The log is set up on load because the other handlers write to gLogW and close it.
         KPPFunktionen.LogDatei_Bereitstellen()
         KPPFunktionen.System_pruefen()
