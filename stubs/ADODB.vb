@@ -80,4 +80,17 @@ Namespace ADODB
 
     End Class
 
+    Public Class Command
+
+        Public Property ActiveConnection As Connection
+        Public Property CommandText As String
+
+        ' Parameters holds the values of the "?" markers in CommandText, in their order.
+        Public Function Execute(Optional ByRef RecordsAffected As Object = Nothing, Optional ByRef Parameters As Object = Nothing, Optional Options As Integer = -1) As Object
+            ActiveConnection.Ausfuehren(CommandText, If(CType(Parameters, Object()), New Object() {}))
+            Return Nothing
+        End Function
+
+    End Class
+
 End Namespace

@@ -91,6 +91,25 @@ Public MustInherit Class Bedienung
         Return File.ReadAllText(datei)
     End Function
 
+    ''' <summary>Runs the steps with a notepad.exe first on PATH that notes the file it gets; gives that file.</summary>
+    Protected Function ImEditor(schritte As Action, meldungen As List(Of String)) As String
+        Dim editor = Path.Combine(Directory.CreateDirectory(Path.Combine(Wurzel, "bin")).FullName, "notepad.exe")
+        File.WriteAllText(editor, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & editor & ".geoeffnet""" & vbLf)
+        Process.Start("chmod", "+x " & editor).WaitForExit()
+        Dim pfad = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(editor) & ":" & pfad)
+        Try
+            meldungen.AddRange(Bedienen(schritte))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", pfad)
+        End Try
+        Dim ende = Date.Now.AddSeconds(10)
+        Do Until File.Exists(editor & ".geoeffnet") OrElse Date.Now > ende
+            Thread.Sleep(50)
+        Loop
+        Return File.ReadAllText(editor & ".geoeffnet").Trim()
+    End Function
+
     ''' <summary>
     ''' Runs the steps on a thread of their own, as the program's UI thread with its own default forms.
     ''' Each MsgBox is answered (OK, and Yes or else No) and closed; the texts come back in order.

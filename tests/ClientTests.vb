@@ -169,27 +169,15 @@ Public Class ClientTests
 
     <Fact>
     Public Sub Abbruch_schliesst_das_Protokoll_und_zeigt_es()
-        Dim editor = Path.Combine(Directory.CreateDirectory(Path.Combine(Wurzel, "bin")).FullName, "notepad.exe")
-        File.WriteAllText(editor, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & editor & ".geoeffnet""" & vbLf)
-        Process.Start("chmod", "+x " & editor).WaitForExit()
-        Dim pfad = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(editor) & ":" & pfad)
-        Try
-            Dim meldungen = Bedienen(Sub()
-                                         Client.Forms.Setup.Show()
-                                         Client.Forms.Setup.Abbrechen.PerformClick()
-                                         Assert.False(Client.Forms.Setup.Visible)
-                                     End Sub)
-            Assert.Equal({"Installationsprotokoll ansehen?"}, meldungen)
-            Assert.Null(Funktionen.gLogW.BaseStream)
-            Dim ende = Date.Now.AddSeconds(10)
-            Do Until File.Exists(editor & ".geoeffnet") OrElse Date.Now > ende
-                Threading.Thread.Sleep(50)
-            Loop
-            Assert.Equal(Funktionen.gLogdatei, File.ReadAllText(editor & ".geoeffnet").Trim())
-        Finally
-            Environment.SetEnvironmentVariable("PATH", pfad)
-        End Try
+        Dim meldungen As New List(Of String)
+        Dim geoeffnet = ImEditor(Sub()
+                                     Client.Forms.Setup.Show()
+                                     Client.Forms.Setup.Abbrechen.PerformClick()
+                                     Assert.False(Client.Forms.Setup.Visible)
+                                 End Sub, meldungen)
+        Assert.Equal({"Installationsprotokoll ansehen?"}, meldungen)
+        Assert.Null(Funktionen.gLogW.BaseStream)
+        Assert.Equal(Funktionen.gLogdatei, geoeffnet)
     End Sub
 
     <Fact>
