@@ -73,7 +73,7 @@ Public Class DatenbankTests
     End Sub
 
     <Fact>
-    Public Sub Deinstallieren_nach_Suche()
+    Public Sub Deinstallieren_nach_Suche_mit_integrierter_Sicherheit()
         Erstellen()
         Dim meldungen = Bedienen(Sub()
                                      Datenbank.Forms.Setup.Show()
@@ -83,7 +83,7 @@ Public Class DatenbankTests
                                          .Suche.PerformClick()
                                          Assert.Equal({"SRV"}, .MeineServer.Items.Cast(Of String))
                                          Assert.Equal("SQL Server 2012", .ServerVersion.SelectedItem)
-                                         .txtUserID.Text = "sa" : .txtPwd.Text = "Admin1"
+                                         .chkIntSec.Checked = True
                                          .UnInstallDB.PerformClick()
                                      End With
                                      Assert.False(Datenbank.Forms.Setup.Deinstallieren.Enabled)
