@@ -15,6 +15,7 @@ Public MustInherit Class Bedienung
     ''' <summary>The folder of the running program, where a setup expects its media.</summary>
     Protected Shared ReadOnly SetupOrdner As String = Path.GetDirectoryName(Application.ExecutablePath)
     Protected ReadOnly Medien As New List(Of String)
+    Protected Const NativeClient11 As String = "SOFTWARE\Microsoft\Microsoft SQL Server Native Client 11.0\Currentversion"
 
     Shared Sub New()
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "KPPAT-Test-Registry"))

@@ -5,8 +5,6 @@ Imports Funktionen = SetupKPPAT_Netz_Client.KPPFunktionen
 Public Class ClientTests
     Inherits Bedienung
 
-    Private Const NativeClient11 As String = "SOFTWARE\Microsoft\Microsoft SQL Server Native Client 11.0\Currentversion"
-
     <Fact>
     Public Sub Start_prueft_System_und_zeigt_Version()
         Schluessel("SOFTWARE\Microsoft\Office\16.0\Access\InstallRoot", "Path", "C:\Office\")

@@ -6,8 +6,6 @@ Imports ClientFunktionen = SetupKPPAT_Netz_Client.KPPFunktionen
 Public Class DatenbankTests
     Inherits Bedienung
 
-    Private Const NativeClient11 As String = "SOFTWARE\Microsoft\Microsoft SQL Server Native Client 11.0\Currentversion"
-
     ''' <summary>The client setup's connection check with the database's login.</summary>
     Private Shared Function ClientVerbindet(passwort As String) As Boolean
         ClientFunktionen.LogDatei_Bereitstellen()
