@@ -22,12 +22,12 @@ Public Class ClientTests
     End Sub
 
     ''' <summary>Media, a stand-in server with the database, the install through KPPAT's Weiter, and the close.</summary>
-    Private Function Installieren(export As String, iniOrdner As String) As List(Of String)
+    Private Function Installieren(export As String, iniOrdner As String, Optional frontendLesbar As Boolean = True) As List(Of String)
         Schluessel("SOFTWARE\Microsoft\Office\14.0\Access\InstallRoot", "Path", "C:\Office\")
         Schluessel(NativeClient11)
         Dim serverOrdner = Server("SRV\INST", "11.0.7001.0", "kppuser", "Geheim1")
         File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(serverOrdner, "Databases", "KPPAT", "Users")).FullName, "kppuser"), "")
-        Frontend("KPPAT791/KPPAT.accde")
+        If frontendLesbar Then Frontend("KPPAT791/KPPAT.accde") Else Medium("KPPAT791/KPPAT.accde", "keine Datenbank")
         Medium("KPPAT791/KPPAT.ico", "ico")
         Medium("KPPAT791/Logos/Logo.bmp", "logo")
         Medium("KPPAT791/Logos/Aktiv.bmp", "aktiv")
@@ -84,6 +84,13 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub Installation_mit_unlesbarem_Frontend_ist_fehlerhaft()
+        Dim meldungen = Installieren(Path.Combine(Wurzel, "Export"), "", frontendLesbar:=False)
+        Assert.StartsWith("Die Installation der Anwendung KPPAT 7.91 ist fehlerhaft", meldungen(0))
+        Assert.Contains("Exportpfad konnte nicht in das Frontend eingetragen werden", File.ReadAllText(Funktionen.gLogdatei))
+    End Sub
+
+    <Fact>
     Public Sub Start_ohne_Access_gibt_den_Hinweis_auf_die_Runtime()
         Dim meldungen = Bedienen(Sub()
                                      Client.Forms.Setup.Show()
@@ -122,6 +129,7 @@ Public Class ClientTests
         Schluessel(NativeClient11)
         Server("SRVA", "13.0.1601.5", "kppuser", "Geheim1")
         Server("SRVB", "11.0.7001.0", "anderer", "Geheim1")
+        Server("SRVC", "", "dritter", "Geheim1")
         Dim meldungen = Bedienen(Sub()
                                      Client.Forms.Setup.Show()
                                      Client.Forms.Setup.KPPAT_Installation.PerformClick()
@@ -134,6 +142,10 @@ Public Class ClientTests
                                          .DBBenutzer.Text = "niemand"
                                          .Server_suchen.PerformClick()
                                          Assert.Empty(.MeineServer.Items)
+                                         .DBBenutzer.Text = "dritter"
+                                         .Server_suchen.PerformClick()
+                                         Assert.Equal({"SRVC"}, .MeineServer.Items.Cast(Of String))
+                                         Assert.Equal("Version unbekannt", .LocalServerVersions.SelectedItem)
                                      End With
                                  End Sub)
         Assert.Single(meldungen)

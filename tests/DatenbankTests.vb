@@ -63,9 +63,9 @@ Public Class DatenbankTests
     <Fact>
     Public Sub Datenbank_erstellen()
         Assert.Equal({"Die Datenbank KPPAT 7.91 wurde installiert.", "Installationsprotokoll ansehen?"}, Erstellen())
+        Dim log = File.ReadAllText(Funktionen.gLogdatei)
         Assert.True(ClientVerbindet("Geheim1"))
         Assert.False(ClientVerbindet("falsch"))
-        Dim log = File.ReadAllText(Funktionen.gLogdatei)
         Assert.Contains("Anlegen des Benutzers kppuser als db_owner abgeschlossen.", log)
         Assert.DoesNotContain("Admin1", log)
     End Sub
@@ -89,6 +89,22 @@ Public Class DatenbankTests
         Assert.Equal({"Die Deinstallation der Datenbank KPPAT wurde vollständig durchgeführt."}, meldungen)
         Assert.Contains("Löschen des Logins kppuser abgeschlossen.", Protokoll(Funktionen.gLogW, Funktionen.gLogdatei))
         Assert.False(ClientVerbindet("Geheim1"))
+    End Sub
+
+    <Fact>
+    Public Sub Serversuche_findet_Server_ohne_Versionsangabe()
+        Schluessel(NativeClient11)
+        Server("SRV", "", "kppuser", "Geheim1")
+        Bedienen(Sub()
+                     Datenbank.Forms.Setup.Show()
+                     Datenbank.Forms.Setup.Deinstallieren.PerformClick()
+                     With Datenbank.Forms.UnInstall
+                         .DBName.Text = "KPPAT" : .DBBenutzer.Text = "kppuser" : .DBPasswort.Text = "Geheim1"
+                         .Suche.PerformClick()
+                         Assert.Equal({"SRV"}, .MeineServer.Items.Cast(Of String))
+                         Assert.Equal("Version unbekannt", .LocalServerVersions.SelectedItem)
+                     End With
+                 End Sub)
     End Sub
 
     <Fact>

@@ -26,7 +26,7 @@ Module KPPFunktionen
 
         mDatum = CStr(Date.Today.Day) & CStr(Date.Today.Month) & CStr(Date.Today.Year) & "_" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString
         gLogdatei = Environment.GetEnvironmentVariable("Tmp") & "\KPPATInstallLog_" & mDatum & ".txt"
-        gLogFS = New System.IO.FileStream(gLogdatei, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+        gLogFS = New System.IO.FileStream(gLogdatei, System.IO.FileMode.Create, System.IO.FileAccess.Write)
         gLogW = New System.IO.StreamWriter(gLogFS)
         gLogW.AutoFlush = True
         gLogW.WriteLine("Installationsprotokoll KPPAT 7.91 (Netzwerkinstallation Datenbank) Installationsstart: " & Date.Now)
@@ -247,7 +247,7 @@ Module KPPFunktionen
             mVersion = rowCurrent.Item(3).ToString
             If Len(mVersion) = 0 Then mVersion = "Version unbekannt"
 
-            If KPPVorhanden(mServermitInstanz, Provider_Bestimmen(rowCurrent.Item(3).ToString)) Then
+            If KPPVorhanden(mServermitInstanz, Provider_Bestimmen(mVersion)) Then
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Server gefunden: " & mServermitInstanz)
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Version gefunden: " & mVersion)
                 gAlleServer = gAlleServer & vbCrLf & mServermitInstanz

@@ -23,9 +23,9 @@ Public Class KPPAT
         Dim Quellordner As String
         Dim PfadLogos, PfadVorlagen As String
         Dim cnnDB As New ADODB.Connection
-        ' Because of On Error Resume Next, a failing step never stops the run. Only the registry
-        ' write checks Err and counts into gFehler, so other failures do not change the final
-        ' message.
+        ' Because of On Error Resume Next, a failing step never stops the run. The registry write
+        ' and the export path step check Err here and count into gFehler; most called routines
+        ' count their own failures. gFehler chooses the final message.
         On Error Resume Next
 
         If DBName.Text = "" Then
@@ -168,6 +168,12 @@ Public Class KPPAT
         cnnDB.Execute("Update _tabSystemparameter SET ParameterWert = '" + Replace(Exportordner, "'", "''") + "' WHERE Parametername='ImportPfad';")
         cnnDB.Close()
         cnnDB = Nothing
+
+        If Err.Number <> 0 Then
+            gLogW.WriteLine("[" + Date.Now().ToString + "] " + "Exportpfad konnte nicht in das Frontend eingetragen werden, Fehler: " + Err.Description)
+            gFehler += 1
+            Err.Clear()
+        End If
 
         MeldungAnzeigenKPPAT("Verbindung zur Datenbank eintragen...", 90)
 

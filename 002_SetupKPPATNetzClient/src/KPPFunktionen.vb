@@ -184,7 +184,7 @@ Module KPPFunktionen
 
         mDatum = CStr(Date.Today.Day) & CStr(Date.Today.Month) & CStr(Date.Today.Year) & "_" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString
         gLogdatei = Environment.GetEnvironmentVariable("Tmp") & "\KPPATInstallLog_" & mDatum & ".txt"
-        gLogFS = New System.IO.FileStream(gLogdatei, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+        gLogFS = New System.IO.FileStream(gLogdatei, System.IO.FileMode.Create, System.IO.FileAccess.Write)
         gLogW = New System.IO.StreamWriter(gLogFS)
         gLogW.AutoFlush = True
         gLogW.WriteLine("Installationsprotokoll KPPAT 7.91 (Netzwerkinstallation Client) Installationsstart: " & Date.Now)
@@ -192,6 +192,8 @@ Module KPPFunktionen
     End Sub
 
     Public Sub Runtime_Regkey()
+
+        On Error Resume Next
 
         gLogW.WriteLine("[" & Date.Now.ToString & "] Sicherheitsabfrage für Access ausschalten... ")
 
@@ -322,17 +324,17 @@ Module KPPFunktionen
         aSysId = New Security.Principal.SecurityIdentifier(Security.Principal.WellKnownSidType.WorldSid, Nothing)
         mOrdner = Left(pPfad, Len(pPfad) - 1)
 
-        Dim sec As New Security.AccessControl.FileSystemAccessRule(aSysId, Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow)
+        Dim sec As New Security.AccessControl.FileSystemAccessRule(aSysId, Security.AccessControl.FileSystemRights.Modify, Security.AccessControl.AccessControlType.Allow)
         Dim DirSec As New Security.AccessControl.DirectorySecurity(mOrdner, Security.AccessControl.AccessControlSections.Group)
         DirSec.AddAccessRule(sec)
         IO.Directory.SetAccessControl(mOrdner, DirSec)
 
         If Err.Number <> 0 Then
-            gLogW.WriteLine("[" & Date.Now.ToString & "] KPPAT Auf " & mOrdner & " konnte kein Vollzugriff gewährt werden. Fehler: " & Err.Number & " " & Err.Description)
+            gLogW.WriteLine("[" & Date.Now.ToString & "] KPPAT Auf " & mOrdner & " konnte kein Änderungsrecht gewährt werden. Fehler: " & Err.Number & " " & Err.Description)
             gFehler += 1
             Err.Clear()
         Else
-            gLogW.WriteLine("[" & Date.Now.ToString & "] KPPAT Auf " & mOrdner & " wurde Vollzugriff gewährt.")
+            gLogW.WriteLine("[" & Date.Now.ToString & "] KPPAT Auf " & mOrdner & " wurde das Änderungsrecht gewährt.")
         End If
 
     End Sub
@@ -393,7 +395,7 @@ L0:
             mVersion = rowCurrent.Item(3).ToString
             If Len(mVersion) = 0 Then mVersion = "Version unbekannt"
 
-            If KPPVorhanden(mServermitInstanz, Provider_Bestimmen(rowCurrent.Item(3).ToString)) Then
+            If KPPVorhanden(mServermitInstanz, Provider_Bestimmen(mVersion)) Then
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Server gefunden: " & mServermitInstanz)
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Version gefunden: " & mVersion)
                 gAlleServer = gAlleServer & vbCrLf & mServermitInstanz
@@ -582,6 +584,7 @@ L0:
         Dim MyKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(gKeyPathAT)
         If MyKey IsNot Nothing Then
             AccdeInstallPfad = MyKey.GetValue("InstallLocation")
+            MyKey.Close()
         Else
             AccdeInstallPfad = ""
         End If
@@ -666,6 +669,7 @@ L0:
             If Err.Number <> 0 Then
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Programmordner konnte nicht gelöscht werden. Fehler: " & Err.Number & " " & Err.Description)
                 gFehler += 1
+                Err.Clear()
             Else
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Programmordner wurde gelöscht.")
             End If
@@ -676,6 +680,7 @@ L0:
             If Err.Number <> 0 Then
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Desktop-Verknüpfung konnte nicht gelöscht werden. Fehler: " & Err.Number & " " & Err.Description)
                 gFehler += 1
+                Err.Clear()
             Else
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Desktop-Verknüpfung wurde gelöscht.")
             End If
@@ -686,6 +691,7 @@ L0:
             If Err.Number <> 0 Then
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Startmenü-Verknüpfung konnte nicht gelöscht werden. Fehler: " & Err.Number & " " & Err.Description)
                 gFehler += 1
+                Err.Clear()
             Else
                 gLogW.WriteLine("[" & Date.Now.ToString & "] Startmenü-Verknüpfung wurde gelöscht.")
             End If
@@ -698,6 +704,7 @@ L0:
         If Err.Number <> 0 Then
             gLogW.WriteLine("[" & Date.Now.ToString & "] Registry-Eintrag SOFTWARE\LORDAVEX\KPPATSQL im Zweig LocalMachine konnte nicht gelöscht werden. Fehler: " & Err.Number & " " & Err.Description)
             gFehler += 1
+            Err.Clear()
         Else
             gLogW.WriteLine("[" & Date.Now.ToString & "] Registry-Eintrag SOFTWARE\LORDAVEX\KPPATSQL im Zweig LocalMachine wurde gelöscht.")
         End If
