@@ -1,6 +1,5 @@
 Public Class Setup
     Dim strSetupPfad As String
-    Dim strSetup As String
 
 
     Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -46,27 +45,27 @@ Public Class Setup
     End Sub
 
     Private Sub NativeClient11_Click(sender As Object, e As EventArgs) Handles NativeClient11.Click
-        Dim OS As String
+        Dim strBit As String
 
         KPPFunktionen.gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher...")
         ' Exact match, including the trailing backslash, selects the 64-bit package.
         If KPPFunktionen.GetOS() = "Wow6432Node\" Then
-            OS = "64 Bit"
+            strBit = "64 Bit"
             ' Wait=True blocks until msiexec exits, so the check below sees the finished install.
-            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC64\sqlncli.msi" & Chr(34), 1, True)
+            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC64\sqlncli.msi" & Chr(34), vbNormalFocus, True)
         Else
-            OS = "32 Bit"
-            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC32\sqlncli.msi" & Chr(34), 1, True)
+            strBit = "32 Bit"
+            Shell("Msiexec.exe /i " & Chr(34) & strSetupPfad & "SQLNativeClient11\NC32\sqlncli.msi" & Chr(34), vbNormalFocus, True)
 
         End If
 
         ' The button stays enabled on failure so the user can retry.
         If KPPFunktionen.NativeClient11NichtInstalliert Then
             NativeClient11.Enabled = True
-            KPPFunktionen.gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & OS & " fehlgeschlagen")
+            KPPFunktionen.gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & strBit & " fehlgeschlagen")
         Else
             NativeClient11.Enabled = False
-            KPPFunktionen.gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & OS & " abgeschlossen.")
+            KPPFunktionen.gLogW.WriteLine("[" & Date.Now.ToString & "] Installation SQL Server Native Client für SQL Server 2012 oder höher " & strBit & " abgeschlossen.")
         End If
 
     End Sub

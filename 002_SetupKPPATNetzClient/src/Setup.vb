@@ -1,6 +1,5 @@
 Public Class Setup
     Dim strSetupPfad As String
-    Dim strSetup As String
 
 
     Private Sub KPPAT_Installation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KPPAT_Installation.Click
