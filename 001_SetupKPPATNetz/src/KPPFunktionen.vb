@@ -139,21 +139,6 @@ Module KPPFunktionen
 
     End Sub
 
-    Public Function FindInstance(pServer As String) As String
-
-        Dim mText As String
-        Dim mInStr As Integer
-
-        mInStr = InStr(1, pServer, "\", vbBinaryCompare)
-        If mInStr <> 0 Then
-            mText = Mid(pServer, mInStr + 1, Len(pServer) - 1)
-        Else
-            mText = "MSSQLSERVER"
-        End If
-        Return mText
-
-    End Function
-
     Public Function Provider_Bestimmen(pVersion As String) As String
 
         Provider_Bestimmen = ""

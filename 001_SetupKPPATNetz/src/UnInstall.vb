@@ -24,8 +24,6 @@ Public Class UnInstall
     Private Sub UnInstallDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnInstallDB.Click
 
         Dim servername As String
-        Dim adminlogin As String
-        Dim adminpwd As String
 
         If Eingabe_ok() = False Then
             Exit Sub
@@ -75,9 +73,7 @@ Public Class UnInstall
             servername = MeineServer.Text + "," + Portnummer.Text
         End If
 
-        adminlogin = txtUserID.Text
-        adminpwd = txtPwd.Text
-        Deinstallation(servername, adminlogin, adminpwd)
+        Deinstallation(servername, txtUserID.Text, txtPwd.Text)
 
         ' The setup form's uninstall button is disabled once Deinstallation returns, so it cannot
         ' be started a second time from there.
@@ -108,21 +104,16 @@ Public Class UnInstall
     End Sub
 
     Sub Felder_oeffnen()
-        Dim datenbank As String
-
         If MeineServer.Text <> "" Then
             txtUserID.Enabled = True
             txtPwd.Enabled = True
             chkIntSec.Enabled = True
-            datenbank = FindInstance(MeineServer.Text)
-
             UnInstallDB.Enabled = True
 
         Else
             txtUserID.Enabled = False
             txtPwd.Enabled = False
             chkIntSec.Enabled = False
-            datenbank = ""
             UnInstallDB.Enabled = False
         End If
     End Sub
@@ -176,8 +167,6 @@ Public Class UnInstall
     ''' leaves the result at its default False.
     ''' </summary>
     Private Function Eingabe_ok() As Boolean
-        Dim ergebnis As Boolean = False
-
         If DBName.Text = "" Then
             MsgBox("Bitte geben Sie den gewünschten Namen für die Datenbank des Auswahltools an.")
             DBName.Focus()
@@ -193,19 +182,7 @@ Public Class UnInstall
             DBPasswort.Focus()
             Exit Function
         End If
-        ergebnis = True
-        Return ergebnis
+        Return True
     End Function
-
-    Private Sub chkIntSec_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIntSec.CheckedChanged
-        If chkIntSec.Checked = True Then
-            txtPwd.Enabled = False
-            txtUserID.Enabled = False
-        Else
-            txtPwd.Enabled = True
-            txtUserID.Enabled = True
-        End If
-
-    End Sub
 
 End Class
