@@ -16,12 +16,11 @@ Public Class KPPAT
     ''' </summary>
     Private Sub InstallKPPAT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstallKPPAT.Click
 
-        Dim Installationsverzeichnis, Exportordner As String
-        Dim Registrysozialname As String
-        Dim WertName, WertInstallpfad As String
+        Dim AccdeDatei, Exportordner As String
+        Dim WertInstallpfad As String
         Dim objLocalRegistry As Object
         Dim Quellordner As String
-        Dim PfadLogos, PfadVorlagen As String
+        Dim PfadLogos As String
         Dim cnnDB As New ADODB.Connection
         ' Because of On Error Resume Next, a failing step never stops the run. The registry write
         ' and the export path step check Err here and count into gFehler; most called routines
@@ -77,11 +76,8 @@ Public Class KPPAT
         ' The source files are expected in the KPPAT791 folder next to the setup executable.
         Quellordner = (New System.IO.FileInfo(Application.ExecutablePath)).DirectoryName + "\KPPAT791\"
         PfadLogos = Quellordner + "Logos\"
-        PfadVorlagen = Quellordner + "Vorlagen\"
 
 
-        Registrysozialname = "."
-        WertName = "InstallLocation"
         WertInstallpfad = Installationspfad.Text
 
         If Microsoft.VisualBasic.Right(WertInstallpfad, 1) <> "\" Then
@@ -92,7 +88,7 @@ Public Class KPPAT
         ' is "C:\Program Files\KPPATSQL\KPPAT.accde".
         WertInstallpfad = WertInstallpfad & "KPPATSQL\"
 
-        Installationsverzeichnis = WertInstallpfad + "KPPAT.accde"
+        AccdeDatei = WertInstallpfad + "KPPAT.accde"
 
 
         Exportordner = Exportpfad.Text
@@ -103,14 +99,13 @@ Public Class KPPAT
         Meldung.Visible = True
         MeldungAnzeigenKPPAT("Lege KPPAT-Registry-Objekte an...", 10)
         gLogW.WriteLine("[" + Date.Now().ToString + "] " + "KPPAT-Registry-Objekte anlegen...")
-        objLocalRegistry = GetObject("winmgmts:{impersonationLevel=impersonate}!\\" & Registrysozialname & "\root\default:StdRegProv")
+        objLocalRegistry = GetObject("winmgmts:{impersonationLevel=impersonate}!\\.\root\default:StdRegProv")
 
-        ' &H80000002 is HKEY_LOCAL_MACHINE. The key is created first so that SetStringValue has a
-        ' key to write InstallLocation into.
+        ' The key is created first so that SetStringValue has a key to write InstallLocation into.
         MeldungAnzeigenKPPAT("Installationskey anlegen...", 20)
         'Installationskey 
-        objLocalRegistry.CreateKey(&H80000002, "SOFTWARE\LORDAVEX\KPPATSQL")
-        objLocalRegistry.SetStringValue(&H80000002, "SOFTWARE\LORDAVEX\KPPATSQL", WertName, WertInstallpfad)
+        objLocalRegistry.CreateKey(HKEY_LOCAL_MACHINE, gKeyPathAT)
+        objLocalRegistry.SetStringValue(HKEY_LOCAL_MACHINE, gKeyPathAT, "InstallLocation", WertInstallpfad)
 
         If Err.Number <> 0 Then
             gLogW.WriteLine("[" + Date.Now().ToString + "] " + "KPPAT-Registry-Objekte konnten nicht angelegt werden, Fehler: " + Err.Description)
@@ -160,7 +155,7 @@ Public Class KPPAT
         MeldungAnzeigenKPPAT("Exportpfad eintragen...", 80)
         ' This opens the front end copied into the install folder, so it must come after
         ' DateiKopieren. It needs the ACE OLEDB 12.0 provider on the client.
-        cnnDB.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" + Installationsverzeichnis)
+        cnnDB.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" + AccdeDatei)
 
         ' Single quotes are doubled so that a path such as C:\O'Neil\ stays inside the SQL string
         ' literal. The export and import parameters both get the same folder.

@@ -574,7 +574,6 @@ L0:
     Public Sub Verbindung_anlegen(ByVal pServer As String)
 
         Dim AccdeInstallPfad As String
-        Dim AccdeDatei As String
         Dim mConStr As String
         Dim mConstrODBC, mPWVS As String
         Dim InstanzDB As String
@@ -591,11 +590,8 @@ L0:
 
         If AccdeInstallPfad <> "" Then
             If Right(AccdeInstallPfad, 1) <> "\" Then AccdeInstallPfad = AccdeInstallPfad & "\"
-            AccdeDatei = AccdeInstallPfad & "KPPAT.accde"
             mConStr = "Provider=" & gProvider & ";Persist Security Info=True;User ID=" & gSQLUser & ";Initial Catalog=" & gSQLDBNAme & ";Data Source=" & pServer
-            mConStr = mConStr
             mConstrODBC = "ODBC;DRIVER={" & gProviderODBC & "};SERVER=" & pServer & ";DATABASE=" & gSQLDBNAme & ";UID=" & gSQLUser & ";REGIONAL=NO"
-            mConstrODBC = mConstrODBC
             mPWVS = fVS(gSQLPasswort)
             InstanzDB = pServer
         Else
