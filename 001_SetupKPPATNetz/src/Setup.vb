@@ -4,8 +4,8 @@ Public Class Setup
 
     Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Replaces the designer's 5.02 texts at load time.
-        Willkommen.Text = "Willkommen bei der Installation des KPP Auswahltools Version 7.91" & " (" & "Netzwerkinstallation Datenbank" & ")"
-        Text = "Setup KPP AT 7.91 (Netzwerkinstallation Datenbank)" & " - Setupversion 7.91 vom 12.12.2019"
+        Willkommen.Text = "Willkommen bei der Installation des KPP Auswahltools Version 7.91 (Netzwerkinstallation Datenbank)"
+        Text = "Setup KPP AT 7.91 (Netzwerkinstallation Datenbank) - Setupversion 7.91 vom 12.12.2019"
         ' The Native Client packages lie in the setup's own folder.
         strSetupPfad = New System.IO.FileInfo(Application.ExecutablePath).DirectoryName & "\"
         KPPFunktionen.LogDatei_Bereitstellen()
